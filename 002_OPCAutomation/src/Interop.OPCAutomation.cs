@@ -531,17 +531,13 @@ namespace OPCAutomation
     /// <summary>
     /// Not exposed to COM; these delegates only carry events on to .NET handlers.
     /// </summary>
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIOPCGroupEvent_AsyncCancelCompleteEventHandler([In] int CancelID);
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIOPCGroupEvent_AsyncReadCompleteEventHandler([In] int TransactionID, [In] int NumItems, [In] ref Array ClientHandles, [In] ref Array ItemValues, [In] ref Array Qualities, [In] ref Array TimeStamps, [In] ref Array Errors);
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIOPCGroupEvent_AsyncWriteCompleteEventHandler([In] int TransactionID, [In] int NumItems, [In] ref Array ClientHandles, [In] ref Array Errors);
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIOPCGroupEvent_DataChangeEventHandler([In] int TransactionID, [In] int NumItems, [In] ref Array ClientHandles, [In] ref Array ItemValues, [In] ref Array Qualities, [In] ref Array TimeStamps);
     [Guid("28E68F9D-8D75-11D1-8DC3-3C302A000000")]
     [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
@@ -555,7 +551,6 @@ namespace OPCAutomation
         void GlobalDataChange([In] int TransactionID, [In] int GroupHandle, [In] int NumItems, [In] ref Array ClientHandles, [In] ref Array ItemValues, [In] ref Array Qualities, [In] ref Array TimeStamps);
     }
     [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public delegate void DIOPCGroupsEvent_GlobalDataChangeEventHandler([In] int TransactionID, [In] int GroupHandle, [In] int NumItems, [In] ref Array ClientHandles, [In] ref Array ItemValues, [In] ref Array Qualities, [In] ref Array TimeStamps);
     [Guid("28E68F93-8D75-11D1-8DC3-3C302A000000")]
     [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible)]
@@ -568,7 +563,6 @@ namespace OPCAutomation
         [DispId(1)]
         void ServerShutDown([In, MarshalAs(UnmanagedType.BStr)] string Reason);
     }
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [ComVisible(false)]
     public delegate void DIOPCServerEvent_ServerShutDownEventHandler([In, MarshalAs(UnmanagedType.BStr)] string Reason);
     [Guid("860A4800-46A4-478B-A776-7F3A019369E3")]

@@ -193,7 +193,7 @@ namespace OPCAutomation
     [DefaultMember("OPCItems")]
     [ComSourceInterfaces("OPCAutomation.DIOPCGroupEvent\0\0")]
     [ClassInterface(ClassInterfaceType.None)]
-    public class OPCGroupClass : IOPCGroup, OPCGroup, DIOPCGroupEvent_Event
+    public partial class OPCGroupClass : IOPCGroup, OPCGroup, DIOPCGroupEvent_Event
     {
         
         /// <summary>
@@ -235,7 +235,7 @@ namespace OPCAutomation
     [DefaultMember("Item")]
     [ComSourceInterfaces("OPCAutomation.DIOPCGroupsEvent\0\0")]
     [ClassInterface(ClassInterfaceType.None)]
-    public class OPCGroupsClass : IOPCGroups, OPCGroups, DIOPCGroupsEvent_Event, IEnumerable
+    public partial class OPCGroupsClass : IOPCGroups, OPCGroups, DIOPCGroupsEvent_Event, IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(-4)]
