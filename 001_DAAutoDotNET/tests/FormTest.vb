@@ -1,4 +1,5 @@
 Imports System.Reflection
+Imports System.Threading
 
 ''' <summary>
 ''' Runs each test in a new empty current folder, where Form1 reads and writes OPCSample.ini, and
@@ -16,12 +17,31 @@ Public MustInherit Class FormTest
         Directory.SetCurrentDirectory(Folder)
     End Sub
 
+    ''' <summary>Shows Form1 with the UI thread's context that Application.Run gives it.</summary>
     Protected Function ShowForm() As Form1
+        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Form = New Form1()
         Form.Show()
         Application.DoEvents()
         Return Form
     End Function
+
+    ''' <summary>Connects to a device of this test's own, at this update rate.</summary>
+    Protected Sub Connect(updateRate As String)
+        ShowForm()
+        Form.txtSvrName.Text = "Test." & Path.GetFileName(Folder)
+        Form.txtUpdateRate.Text = updateRate
+        Form.btnConnect.PerformClick()
+    End Sub
+
+    ''' <summary>Pumps messages, and with them the server's events, until done or the time is up.</summary>
+    Protected Sub PumpUntil(done As Func(Of Boolean), Optional seconds As Double = 5)
+        Dim deadline As Date = Date.Now.AddSeconds(seconds)
+        Do Until done() OrElse Date.Now > deadline
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+    End Sub
 
     ''' <summary>One column of the 8 rows: txtItemName, txtValue, txtTime or txtQuality.</summary>
     Protected Function Column(name As String) As TextBox()

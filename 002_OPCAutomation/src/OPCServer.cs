@@ -7,7 +7,8 @@ namespace OPCAutomation
     /// Coclass interface: New OPCServer() creates the class that CoClass names. It adds to
     /// IOPCAutoServer only its default member, OPCGroups.
     /// </summary>
-    [ComImport, Guid("28E68F92-8D75-11D1-8DC3-3C302A000000"), CoClass(typeof(OPCServerClass))]
+    // No COM here, so New OPCServer() makes the stand-in server of stubs/OPCServer.
+    [ComImport, Guid("28E68F92-8D75-11D1-8DC3-3C302A000000"), CoClass(typeof(StandInServer))]
     public interface OPCServer : IOPCAutoServer
     {
         [DispId(0)]
