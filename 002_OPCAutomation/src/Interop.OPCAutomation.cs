@@ -89,7 +89,9 @@ namespace OPCAutomation
         {
             lock (this)
             {
-                int count = m_aEventSinkHelpers.Count;
+                // The list is null before the first add and after the last remove; there is
+                // nothing to remove then.
+                int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++)
                 {
                     DIOPCGroupsEvent_SinkHelper sinkHelper = ((DIOPCGroupsEvent_SinkHelper)m_aEventSinkHelpers[index]);
@@ -238,7 +240,7 @@ namespace OPCAutomation
         {
             lock (this)
             {
-                int count = m_aEventSinkHelpers.Count;
+                int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++)
                 {
                     DIOPCGroupEvent_SinkHelper sinkHelper = ((DIOPCGroupEvent_SinkHelper)m_aEventSinkHelpers[index]);
@@ -285,7 +287,7 @@ namespace OPCAutomation
         {
             lock (this)
             {
-                int count = m_aEventSinkHelpers.Count;
+                int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++)
                 {
                     DIOPCGroupEvent_SinkHelper sinkHelper = ((DIOPCGroupEvent_SinkHelper)m_aEventSinkHelpers[index]);
@@ -329,7 +331,7 @@ namespace OPCAutomation
         {
             lock (this)
             {
-                int count = m_aEventSinkHelpers.Count;
+                int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++)
                 {
                     DIOPCGroupEvent_SinkHelper sinkHelper = ((DIOPCGroupEvent_SinkHelper)m_aEventSinkHelpers[index]);
@@ -373,7 +375,7 @@ namespace OPCAutomation
         {
             lock (this)
             {
-                int count = m_aEventSinkHelpers.Count;
+                int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++)
                 {
                     DIOPCGroupEvent_SinkHelper sinkHelper = ((DIOPCGroupEvent_SinkHelper)m_aEventSinkHelpers[index]);
@@ -469,7 +471,7 @@ namespace OPCAutomation
         {
             lock (this)
             {
-                int count = m_aEventSinkHelpers.Count;
+                int count = (m_aEventSinkHelpers == null) ? 0 : m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++)
                 {
                     DIOPCServerEvent_SinkHelper sinkHelper = ((DIOPCServerEvent_SinkHelper)m_aEventSinkHelpers[index]);

@@ -25,13 +25,18 @@ public class GroupEventProviderTests
         public void EnumConnections(out UCOMIEnumConnections ppEnum) { throw new NotSupportedException(); }
     }
 
+    /// <summary>Makes the provider of T as the runtime makes it for a COM object's events.</summary>
+    static T Provider<T>(ConnectionPoint point)
+    {
+        var attribute = (ComEventInterfaceAttribute)Attribute.GetCustomAttribute(typeof(T), typeof(ComEventInterfaceAttribute));
+        return (T)Activator.CreateInstance(attribute.EventProvider, BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic, null, new object[] { point }, null);
+    }
+
     [Fact]
     public void EachHandlerAdvisesItsOwnSinkAndRemovingOneUnadvisesOnlyItsCookie()
     {
-        // Made as the runtime makes it for a COM object's events.
-        var attribute = (ComEventInterfaceAttribute)Attribute.GetCustomAttribute(typeof(DIOPCGroupEvent_Event), typeof(ComEventInterfaceAttribute));
         var point = new ConnectionPoint();
-        var events = (DIOPCGroupEvent_Event)Activator.CreateInstance(attribute.EventProvider, BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic, null, new object[] { point }, null);
+        var events = Provider<DIOPCGroupEvent_Event>(point);
         int first = 0, second = 0;
         DIOPCGroupEvent_DataChangeEventHandler firstHandler = (int id, int n, ref Array h, ref Array v, ref Array q, ref Array t) => first = id;
         DIOPCGroupEvent_DataChangeEventHandler secondHandler = (int id, int n, ref Array h, ref Array v, ref Array q, ref Array t) => second = id;
@@ -49,5 +54,22 @@ public class GroupEventProviderTests
         Assert.Equal(new[] { 1 }, point.Unadvised);
         ((DIOPCGroupEvent)point.Sinks[2]).DataChange(9, 0, ref none, ref none, ref none, ref none);
         Assert.Equal(new[] { 0, 9 }, new[] { first, second });
+    }
+
+    [Fact]
+    public void RemovingAHandlerBeforeAnyAddDoesNothing()
+    {
+        var point = new ConnectionPoint();
+        var groups = Provider<DIOPCGroupsEvent_Event>(point);
+        var group = Provider<DIOPCGroupEvent_Event>(point);
+        var server = Provider<DIOPCServerEvent_Event>(point);
+
+        groups.GlobalDataChange -= delegate { };
+        group.DataChange -= delegate { };
+        group.AsyncReadComplete -= delegate { };
+        group.AsyncWriteComplete -= delegate { };
+        group.AsyncCancelComplete -= delegate { };
+        server.ServerShutDown -= delegate { };
+        Assert.Empty(point.Unadvised);
     }
 }
