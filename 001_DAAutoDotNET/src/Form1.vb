@@ -100,7 +100,7 @@ Public Class Form1
 			Input(1, txtSvrName.Text)
 			Input(1, txtUpdateRate.Text)
 			
-			For I = 0 To ITEMMAX
+			For I = 0 To ITEMMAX - 1
 				If (EOF(1)) Then
 					Exit For
 				Else
