@@ -50,12 +50,9 @@ namespace OPCAutomation
 
         private void Init()
         {
-            System.Runtime.InteropServices.UCOMIConnectionPoint tp = null;
             // Interface ID of the outgoing event interface whose connection point is requested.
-            // Guid(byte[]) requires exactly 16 bytes.
-            Guid tmp = new Guid(new byte[] { 0x9D, 0x8F, 0xE6, 0x28, 0x75, 0x8D, 0xD1, 0x11, 0x8D, 0xC3, 0x3C, 0x30, 0x2A, 0x00, 0x00, 0x00 });
-            m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out tp);
-            m_ConnectionPoint = tp;
+            Guid eventInterfaceId = typeof(DIOPCGroupsEvent).GUID;
+            m_ConnectionPointContainer.FindConnectionPoint(ref eventInterfaceId, out m_ConnectionPoint);
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -211,10 +208,8 @@ namespace OPCAutomation
 
         private void Init()
         {
-            System.Runtime.InteropServices.UCOMIConnectionPoint tp = null;
-            Guid tmp = new Guid(new byte[] { 0x97, 0x8F, 0xE6, 0x28, 0x75, 0x8D, 0xD1, 0x11, 0x8D, 0xC3, 0x3C, 0x30, 0x2A, 0x00, 0x00, 0x00 });
-            m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out tp);
-            m_ConnectionPoint = tp;
+            Guid eventInterfaceId = typeof(DIOPCGroupEvent).GUID;
+            m_ConnectionPointContainer.FindConnectionPoint(ref eventInterfaceId, out m_ConnectionPoint);
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -442,10 +437,8 @@ namespace OPCAutomation
 
         private void Init()
         {
-            System.Runtime.InteropServices.UCOMIConnectionPoint tp = null;
-            Guid tmp = new Guid(new byte[] { 0x93, 0x8F, 0xE6, 0x28, 0x75, 0x8D, 0xD1, 0x11, 0x8D, 0xC3, 0x3C, 0x30, 0x2A, 0x00, 0x00, 0x00 });
-            m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out tp);
-            m_ConnectionPoint = tp;
+            Guid eventInterfaceId = typeof(DIOPCServerEvent).GUID;
+            m_ConnectionPointContainer.FindConnectionPoint(ref eventInterfaceId, out m_ConnectionPoint);
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
