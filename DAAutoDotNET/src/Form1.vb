@@ -113,7 +113,7 @@ Public Class Form1
 			txtSvrName.Text = "ServerProva.Melsec"
 			txtUpdateRate.Text = "1000"
 			For I = 1 To ITEMMAX
-				txtItemName(I - 1).Text = "Device1.D" & Format(I - 0, "")
+				txtItemName(I - 1).Text = "Device1.D" & Format(I, "")
 			Next I
 			FileClose(1)
 		End Try
