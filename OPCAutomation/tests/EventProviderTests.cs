@@ -7,7 +7,7 @@ using System.Runtime.InteropServices;
 using OPCAutomation;
 using Xunit;
 
-public class GroupEventProviderTests
+public class EventProviderTests
 {
     /// <summary>Test double of a COM object's connection point and its container.</summary>
     class ConnectionPoint : UCOMIConnectionPointContainer, UCOMIConnectionPoint
